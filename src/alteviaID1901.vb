@@ -31,6 +31,23 @@ Partial Public NotInheritable Class alteviaID1901
     End Sub
 
     ''' <summary>
+    ''' mDeftSupRate is set before InitWH, which copies it into the definition and the Flat %
+    ''' prompt default.
+    ''' </summary>
+    Private Shared Sub Init()
+        mTaxObjId = TaxEngine.pbInterfaces2.pbTaxObjId.Id
+        mTaxObjName = "Idaho"
+        mEffectiveDate = ChangeDate("1-1-2019")
+        mImplementationDate = ChangeDate("7-5-2019")
+        ' The top rate of the tables below.
+        mDeftSupRate = 0.06925
+        mBonusRate = 0.06925
+        mBonusRateTip = ""
+        InitWH()
+        InitOtherTaxes()
+    End Sub
+
+    ''' <summary>
     ''' Builds the single withholding tax: one bracket table per filing status, plus the prompts
     ''' that pick a status and its inputs.
     ''' </summary>
