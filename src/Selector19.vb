@@ -96,7 +96,7 @@ Public NotInheritable Class Selector19
 
         rev = New AlteviaCatalogRevision
         With rev
-            .Note = "Fixes for MI, NC and VT"""
+            .Note = "Fixes for MI, NC and VT"
             .ImplementationDate = New Date(mCatalogYear, 3, 11)
             .EffectiveDate = New Date(mCatalogYear, 1, 1)
             .ReleaseDate = New Date(mCatalogYear, 3, 11)
