@@ -24,7 +24,7 @@ Public NotInheritable Class alteviaIL1801
     Private Shared mDeftSupRate As Double
     Private Shared mBonusRate As Double
     Private Shared mBonusRateTip As String = ""
-    Private Const mPerAllow As Double = 2000.0
+    Private Const mPerAllow As Double = 2225.0
     Private Const mDepAllow As Double = 1000.0
 
     ''' <summary>
