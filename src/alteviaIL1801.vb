@@ -42,7 +42,7 @@ Public NotInheritable Class alteviaIL1801
     ''' leave those copies at zero.
     ''' </summary>
     Private Shared Sub Init()
-        mTaxObjId = TaxEngine.pbInterfaces2.pbTaxObjId.pbTOStateIL
+        mTaxObjId = TaxEngine.pbInterfaces2.pbTaxObjId.Il
         mTaxObjName = "Illinois"
         mEffectiveDate = ChangeDate("1-1-2018")
         mImplementationDate = ChangeDate("1-1-2018")

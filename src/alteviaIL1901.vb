@@ -42,7 +42,7 @@ Public NotInheritable Class alteviaIL1901
     ''' leave those copies at zero.
     ''' </summary>
     Private Shared Sub Init()
-        mTaxObjId = TaxEngine.pbInterfaces2.pbTaxObjId.pbTOStateIL
+        mTaxObjId = TaxEngine.pbInterfaces2.pbTaxObjId.Il
         mTaxObjName = "Illinois"
         mEffectiveDate = ChangeDate("1-1-2019")
         mImplementationDate = ChangeDate("1-1-2019")

@@ -31,7 +31,7 @@ Public NotInheritable Class alteviaNV0701
 
     Private Shared Sub Init()
 
-        mTaxObjId = pbTaxObjId.Nevada
+        mTaxObjId = pbTaxObjId.Nv
         mTaxObjName = "Nevada"
         mEffectiveDate = DateChange.ChangeDate("1-1-2007")
         mImplementationDate = DateChange.ChangeDate("1-1-2007")

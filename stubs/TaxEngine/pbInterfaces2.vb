@@ -57,9 +57,6 @@ Namespace pbInterfaces2
         Wv
         Wi
         Wy
-        ' Other names of the same jurisdictions.
-        pbTOStateIL = Il
-        Nevada = Nv
     End Enum
 
     Public Enum pbTaxRateType
