@@ -33,8 +33,8 @@ Public NotInheritable Class alteviaNV0701
 
         mTaxObjId = pbTaxObjId.Nv
         mTaxObjName = "Nevada"
-        mEffectiveDate = DateChange.ChangeDate("1-1-2007")
-        mImplementationDate = DateChange.ChangeDate("1-1-2007")
+        mEffectiveDate = ChangeDate("1-1-2007")
+        mImplementationDate = ChangeDate("1-1-2007")
 
         InitWH()
         InitOtherTaxes()

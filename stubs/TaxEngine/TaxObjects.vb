@@ -30,8 +30,11 @@ Namespace TaxObjects
         Private mEmpTaxes As New alteviaTaxDescriptions
         Private mEmperTaxes As New alteviaTaxDescriptions
 
+        ''' <summary>
+        ''' Reads a month-day-year date such as "1-25-2019", whatever the machine's culture.
+        ''' </summary>
         Protected Shared Function ChangeDate(ByVal MonthDayYear As String) As Date
-            Return DateChange.ChangeDate(MonthDayYear)
+            Return Date.ParseExact(MonthDayYear, "M-d-yyyy", Globalization.CultureInfo.InvariantCulture)
         End Function
 
         ''' <summary>
@@ -109,15 +112,6 @@ Namespace TaxObjects
                 Return mEmperTaxes
             End Get
         End Property
-    End Class
-
-    Public NotInheritable Class DateChange
-        ''' <summary>
-        ''' Reads a month-day-year date such as "1-25-2019", whatever the machine's culture.
-        ''' </summary>
-        Public Shared Function ChangeDate(ByVal MonthDayYear As String) As Date
-            Return Date.ParseExact(MonthDayYear, "M-d-yyyy", Globalization.CultureInfo.InvariantCulture)
-        End Function
     End Class
 
     Public Class alteviaTaxDescriptions
