@@ -188,9 +188,6 @@ Public NotInheritable Class alteviaIL1901
         MyBase.mDeftSupRate = mDeftSupRate
         MyBase.mBonusRate = mBonusRate
         MyBase.mBonusRateTip = mBonusRateTip
-        MyBase.mDeftSupRate = mDeftSupRate
-        MyBase.mBonusRate = mBonusRate
-        MyBase.mBonusRateTip = mBonusRateTip
         mW4Link = "http://tax.illinois.gov/taxforms/withholding/il-w-4.pdf"
         mW4Name = "IL-W-4"
         mTaxGuideLink = "http://tax.illinois.gov/TaxForms/Withholding/2018-IL-700-T.pdf"
