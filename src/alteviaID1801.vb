@@ -67,7 +67,6 @@ Partial Public NotInheritable Class alteviaID1801
         wWH.PreTaxRec.RecognizePlan(Altevia.TaxEngine.pbInterfaces2.pbPreTaxType.pbPlanPretax_Cont) = True
 
         Dim tt As Altevia.TaxEngine.TaxObjects.alteviaTaxTable
-        Dim tb As Altevia.TaxEngine.TaxObjects.alteviaTaxBracket
 
         ' Table keys must equal the status pick-list codes. "L" and "X" have no table.
         tt = wWH.TaxTables.Add("S")
@@ -75,27 +74,27 @@ Partial Public NotInheritable Class alteviaID1801
         ' row below's second figure plus that row's rate times the gap: 273 + (23279 - 19519)
         ' x 0.06625 = 522.1, kept as 522. Changing any first figure or rate means recomputing
         ' every row above it.
-        tb = tt.Add(23279, 522, 0.06925)
-        tb = tt.Add(19519, 273, 0.06625)
-        tb = tt.Add(18015, 188, 0.05625)
-        tb = tt.Add(16511, 118, 0.04625)
-        tb = tt.Add(15008, 64, 0.03625)
-        tb = tt.Add(13504, 17, 0.03125)
-        tb = tt.Add(12000, 0, 0.01125)
+        tt.Add(23279, 522, 0.06925)
+        tt.Add(19519, 273, 0.06625)
+        tt.Add(18015, 188, 0.05625)
+        tt.Add(16511, 118, 0.04625)
+        tt.Add(15008, 64, 0.03625)
+        tt.Add(13504, 17, 0.03125)
+        tt.Add(12000, 0, 0.01125)
         ' The closing zero row gives no tax from 0 up to the lowest taxed figure.
-        tb = tt.Add(0, 0, 0)
+        tt.Add(0, 0, 0)
 
         ' Every first figure here is twice the matching "S" figure, e.g. 12000 x 2 = 24000 and
         ' 23279 x 2 = 46558. Keep the two tables in step.
         tt = wWH.TaxTables.Add("M")
-        tb = tt.Add(46558, 1043, 0.06925)
-        tb = tt.Add(39038, 545, 0.06625)
-        tb = tt.Add(36030, 376, 0.05625)
-        tb = tt.Add(33022, 237, 0.04625)
-        tb = tt.Add(30016, 128, 0.03625)
-        tb = tt.Add(27008, 34, 0.03125)
-        tb = tt.Add(24000, 0, 0.01125)
-        tb = tt.Add(0, 0, 0)
+        tt.Add(46558, 1043, 0.06925)
+        tt.Add(39038, 545, 0.06625)
+        tt.Add(36030, 376, 0.05625)
+        tt.Add(33022, 237, 0.04625)
+        tt.Add(30016, 128, 0.03625)
+        tt.Add(27008, 34, 0.03125)
+        tt.Add(24000, 0, 0.01125)
+        tt.Add(0, 0, 0)
 
         Dim tax As New TaxObjects.alteviaTaxDescription
         tax.ExcludeCode = TaxEngine.pbInterfaces2.pbExclude.pbWith_Holding_Tax

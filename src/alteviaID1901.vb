@@ -67,7 +67,6 @@ Partial Public NotInheritable Class alteviaID1901
         wWH.PreTaxRec.RecognizePlan(Altevia.TaxEngine.pbInterfaces2.pbPreTaxType.pbPlanPretax_Cont) = True
 
         Dim tt As Altevia.TaxEngine.TaxObjects.alteviaTaxTable
-        Dim tb As Altevia.TaxEngine.TaxObjects.alteviaTaxBracket
 
         ' Table keys must equal the status pick-list codes. "L" and "X" have no table.
         tt = wWH.TaxTables.Add("S")
@@ -75,27 +74,27 @@ Partial Public NotInheritable Class alteviaID1901
         ' row below's second figure plus that row's rate times the gap: 279 + (23754 - 19903)
         ' x 0.06625 = 534.1, kept as 534. Changing any first figure or rate means recomputing
         ' every row above it.
-        tb = tt.Add(23754, 534, 0.06925)
-        tb = tt.Add(19903, 279, 0.06625)
-        tb = tt.Add(18362, 192, 0.05625)
-        tb = tt.Add(16822, 121, 0.04625)
-        tb = tt.Add(15281, 65, 0.03625)
-        tb = tt.Add(13741, 17, 0.03125)
-        tb = tt.Add(12200, 0, 0.01125)
+        tt.Add(23754, 534, 0.06925)
+        tt.Add(19903, 279, 0.06625)
+        tt.Add(18362, 192, 0.05625)
+        tt.Add(16822, 121, 0.04625)
+        tt.Add(15281, 65, 0.03625)
+        tt.Add(13741, 17, 0.03125)
+        tt.Add(12200, 0, 0.01125)
         ' The closing zero row gives no tax from 0 up to the lowest taxed figure.
-        tb = tt.Add(0, 0, 0)
+        tt.Add(0, 0, 0)
 
         ' Every first figure here is twice the matching "S" figure, e.g. 12200 x 2 = 24400 and
         ' 23754 x 2 = 47508. Keep the two tables in step.
         tt = wWH.TaxTables.Add("M")
-        tb = tt.Add(47508, 1068, 0.06925)
-        tb = tt.Add(39806, 558, 0.06625)
-        tb = tt.Add(36724, 385, 0.05625)
-        tb = tt.Add(33644, 243, 0.04625)
-        tb = tt.Add(30562, 131, 0.03625)
-        tb = tt.Add(27482, 35, 0.03125)
-        tb = tt.Add(24400, 0, 0.01125)
-        tb = tt.Add(0, 0, 0)
+        tt.Add(47508, 1068, 0.06925)
+        tt.Add(39806, 558, 0.06625)
+        tt.Add(36724, 385, 0.05625)
+        tt.Add(33644, 243, 0.04625)
+        tt.Add(30562, 131, 0.03625)
+        tt.Add(27482, 35, 0.03125)
+        tt.Add(24400, 0, 0.01125)
+        tt.Add(0, 0, 0)
 
         Dim tax As New TaxObjects.alteviaTaxDescription
         tax.ExcludeCode = TaxEngine.pbInterfaces2.pbExclude.pbWith_Holding_Tax

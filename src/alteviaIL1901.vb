@@ -78,12 +78,11 @@ Public NotInheritable Class alteviaIL1901
         ' holds.
         wWH.TaxTables = New TaxObjects.alteviaTaxTables()
         Dim tt As Altevia.TaxEngine.TaxObjects.alteviaTaxTable
-        Dim tb As Altevia.TaxEngine.TaxObjects.alteviaTaxBracket
         ' The key must equal the "N" status code. "L" and "X" get no table.
         tt = wWH.TaxTables.Add("N")
         ' A single row from zero, so every taxable amount gets the same rate. It holds
         ' mDeftSupRate as it stands when InitWH runs.
-        tb = tt.Add(0, 0, mDeftSupRate)
+        tt.Add(0, 0, mDeftSupRate)
 
         Dim tax As New TaxObjects.alteviaTaxDescription
         tax.ExcludeCode = TaxEngine.pbInterfaces2.pbExclude.pbWith_Holding_Tax

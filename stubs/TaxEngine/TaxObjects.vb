@@ -169,11 +169,9 @@ Namespace TaxObjects
             Key = TableKey
         End Sub
 
-        Public Overloads Function Add(ByVal Over As Double, ByVal BaseTax As Double, ByVal Rate As Double) As alteviaTaxBracket
-            Dim bracket As New alteviaTaxBracket(Over, BaseTax, Rate)
-            Add(bracket)
-            Return bracket
-        End Function
+        Public Overloads Sub Add(ByVal Over As Double, ByVal BaseTax As Double, ByVal Rate As Double)
+            Add(New alteviaTaxBracket(Over, BaseTax, Rate))
+        End Sub
     End Class
 
     ''' <summary>
