@@ -109,7 +109,7 @@ Partial Public NotInheritable Class alteviaID1901
         'define UI Prompts
         '-----------------------
         Dim myPrompt As TaxObjects.alteviaPrompt
-        Dim tPrompt As TaxObjects.alteviaPrompt
+        Dim statusPrompt As TaxObjects.alteviaPrompt
         ' The first code of each pair is the value matched against the table keys and against
         ' the codes listed on dependent prompts.
         Dim TempList As New Altevia.TaxEngine.TaxObjects.alteviaPickList
@@ -118,14 +118,14 @@ Partial Public NotInheritable Class alteviaID1901
         TempList.Add("L", "L-Flat %")
         TempList.Add("X", "Exempt")
 
-        tPrompt = New TaxObjects.alteviaPrompt
-        tPrompt.PickList = TempList
-        tPrompt.Desc = "Status"
-        tPrompt.Type = TaxEngine.pbInterfaces2.pbPromptType.pbPromptTypeStatic
-        tPrompt.ValueType = TaxEngine.pbInterfaces2.pbPromptValueType.pbPromptValueTypeString
+        statusPrompt = New TaxObjects.alteviaPrompt
+        statusPrompt.PickList = TempList
+        statusPrompt.Desc = "Status"
+        statusPrompt.Type = TaxEngine.pbInterfaces2.pbPromptType.pbPromptTypeStatic
+        statusPrompt.ValueType = TaxEngine.pbInterfaces2.pbPromptValueType.pbPromptValueTypeString
         ' "M" must stay one of the pick-list codes above.
-        tPrompt.DeftValue = "M"
-        tax.UIPrompts.Add(tPrompt)
+        statusPrompt.DeftValue = "M"
+        tax.UIPrompts.Add(statusPrompt)
 
         myPrompt = New TaxObjects.alteviaPrompt
         myPrompt.Desc = "Qualifying Children"
@@ -136,7 +136,7 @@ Partial Public NotInheritable Class alteviaID1901
         ' Dollar figure tied to each qualifying child entered.
         myPrompt.AssocValue = mStdAllow
         myPrompt.PromptWhen = TaxEngine.pbInterfaces2.pbPromptWhen.pbPromptWhenGTEZero
-        myPrompt.DependentsOnPrompt = tPrompt
+        myPrompt.DependentsOnPrompt = statusPrompt
         ' The capacity is only a starting size. Each listed code must be a status pick-list
         ' code.
         myPrompt.DependentsOnValuesArray = New ArrayList(2)
@@ -151,7 +151,7 @@ Partial Public NotInheritable Class alteviaID1901
         ' Same rate as the definition's default, copied when InitWH runs.
         myPrompt.DeftValue = mDeftSupRate
         myPrompt.PromptWhen = TaxEngine.pbInterfaces2.pbPromptWhen.pbPromptWhenDeftValue
-        myPrompt.DependentsOnPrompt = tPrompt
+        myPrompt.DependentsOnPrompt = statusPrompt
         myPrompt.DependentsOnValuesArray = New ArrayList(1)
         myPrompt.DependentsOnValuesArray.Add("L")
         tax.UIPrompts.Add(myPrompt)

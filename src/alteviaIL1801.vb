@@ -97,7 +97,7 @@ Public NotInheritable Class alteviaIL1801
         'define UI Prompts
         '-----------------------
         Dim myPrompt As TaxObjects.alteviaPrompt
-        Dim tPrompt As TaxObjects.alteviaPrompt
+        Dim statusPrompt As TaxObjects.alteviaPrompt
         ' The first code of each pair is the value matched against the table key and against
         ' the codes listed on dependent prompts.
         Dim TempList As New Altevia.TaxEngine.TaxObjects.alteviaPickList
@@ -105,14 +105,14 @@ Public NotInheritable Class alteviaIL1801
         TempList.Add("L", "L-Flat %")
         TempList.Add("X", "Exempt")
 
-        tPrompt = New TaxObjects.alteviaPrompt
-        tPrompt.PickList = TempList
-        tPrompt.Desc = "Status"
+        statusPrompt = New TaxObjects.alteviaPrompt
+        statusPrompt.PickList = TempList
+        statusPrompt.Desc = "Status"
         ' "N" must stay one of the pick-list codes above.
-        tPrompt.DeftValue = "N"
-        tPrompt.Type = TaxEngine.pbInterfaces2.pbPromptType.pbPromptTypeStatic
-        tPrompt.ValueType = TaxEngine.pbInterfaces2.pbPromptValueType.pbPromptValueTypeString
-        tax.UIPrompts.Add(tPrompt)
+        statusPrompt.DeftValue = "N"
+        statusPrompt.Type = TaxEngine.pbInterfaces2.pbPromptType.pbPromptTypeStatic
+        statusPrompt.ValueType = TaxEngine.pbInterfaces2.pbPromptValueType.pbPromptValueTypeString
+        tax.UIPrompts.Add(statusPrompt)
 
         myPrompt = New TaxObjects.alteviaPrompt
         myPrompt.Desc = "Basic Allows"
@@ -122,7 +122,7 @@ Public NotInheritable Class alteviaIL1801
         ' Dollar figure tied to each basic allowance entered.
         myPrompt.AssocValue = mPerAllow
         myPrompt.PromptWhen = TaxEngine.pbInterfaces2.pbPromptWhen.pbPromptWhenGTEZero
-        myPrompt.DependentsOnPrompt = tPrompt
+        myPrompt.DependentsOnPrompt = statusPrompt
         ' The capacity is only a starting size. Each listed code must be a status pick-list
         ' code.
         myPrompt.DependentsOnValuesArray = New ArrayList(2)
@@ -139,7 +139,7 @@ Public NotInheritable Class alteviaIL1801
         ' figure so each count has its own amount.
         myPrompt.AssocValue = mDepAllow
         myPrompt.PromptWhen = TaxEngine.pbInterfaces2.pbPromptWhen.pbPromptWhenGTEZero
-        myPrompt.DependentsOnPrompt = tPrompt
+        myPrompt.DependentsOnPrompt = statusPrompt
         myPrompt.DependentsOnValuesArray = New ArrayList(2)
         myPrompt.DependentsOnValuesArray.Add("X")
         myPrompt.DependentsOnValuesArray.Add("L")
@@ -152,7 +152,7 @@ Public NotInheritable Class alteviaIL1801
         ' Same rate as the definition's default, copied when InitWH runs.
         myPrompt.DeftValue = mDeftSupRate
         myPrompt.PromptWhen = TaxEngine.pbInterfaces2.pbPromptWhen.pbPromptWhenDeftValue
-        myPrompt.DependentsOnPrompt = tPrompt
+        myPrompt.DependentsOnPrompt = statusPrompt
         myPrompt.DependentsOnValuesArray = New ArrayList(1)
         myPrompt.DependentsOnValuesArray.Add("L")
         tax.UIPrompts.Add(myPrompt)
