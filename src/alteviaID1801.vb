@@ -1,6 +1,6 @@
 Option Compare Text
 
-Partial Public NotInheritable Class alteviaID1801
+Public NotInheritable Class alteviaID1801
     Inherits Altevia.TaxEngine.TaxObjects.alteviaTaxObject
 
     ''' <summary>
