@@ -20,7 +20,7 @@ Public NotInheritable Class alteviaID1801
     Private Shared mDeftSupRate As Double
     Private Shared mBonusRate As Double
     Private Shared mBonusRateTip As String = ""
-    Private Const mStdAllow As Double = 2960.0#
+    Private Const mStdAllow As Double = 2960.0
 
     ''' <summary>
     ''' This runs once per class, before the first instance is built. Every instance then copies
